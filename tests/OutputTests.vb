@@ -95,7 +95,7 @@ Public Class OutputTests
     Public Sub EmptyBoxOfAFileChannelStopsBeforeTheCardDialog()
         Dim main = OpenMain()
         main.optAna1File.PerformClick()
-        main.txtAna1PathName.Text = Tone("BELL.wav")
+        main.txtAna1PathName.Text = "/music/BELL.wav"
         main.optBgm1File.PerformClick()
 
         Assert.Equal({"BGM1ファイルを指定してください"}, RunJob(main))
