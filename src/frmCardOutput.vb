@@ -94,7 +94,8 @@ Public Class frmCardOutput
     End Function
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        DispDriveInfo(m_strFolder)
+        ' Refreshes the selected entry as selecting it does, so the placeholder shows no drive.
+        cboDrive_SelectedIndexChanged(sender, e)
     End Sub
 
     Private Sub frmCardOutput_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing

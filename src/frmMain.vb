@@ -36,33 +36,34 @@ Public Class frmMain
     Private m_ffmpregFlag As Boolean
 
     ''' <summary>
-    ''' PerformClick routes the restored choice through the Click handlers so the paired option,
-    ''' path box and browse button follow it.
+    ''' The restored choice goes through the Click handlers, called directly since PerformClick does
+    ''' nothing while the form is not yet visible, so the paired option, path box and browse button
+    ''' follow it.
     ''' </summary>
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call LoadSetting()
         If optAna1File.Checked Then
-            optAna1File.PerformClick()
+            optAna1File_Clicked(optAna1File, EventArgs.Empty)
         Else
-            optAna1BuiltIn.PerformClick()
+            optAna1BuiltIn_Clicked(optAna1BuiltIn, EventArgs.Empty)
         End If
 
         If optAna2File.Checked Then
-            optAna2File.PerformClick()
+            optAna2File_Clicked(optAna2File, EventArgs.Empty)
         Else
-            optAna2BuiltIn.PerformClick()
+            optAna2BuiltIn_Clicked(optAna2BuiltIn, EventArgs.Empty)
         End If
 
         If optBgm1File.Checked Then
-            optBgm1File.PerformClick()
+            optBgm1File_Clicked(optBgm1File, EventArgs.Empty)
         Else
-            optBgm1BuiltIn.PerformClick()
+            optBgm1BuiltIn_Clicked(optBgm1BuiltIn, EventArgs.Empty)
         End If
 
         If optBgm2File.Checked Then
-            optBgm2File.PerformClick()
+            optBgm2File_Clicked(optBgm2File, EventArgs.Empty)
         Else
-            optBgm2BuiltIn.PerformClick()
+            optBgm2BuiltIn_Clicked(optBgm2BuiltIn, EventArgs.Empty)
         End If
 
         lblStatus.Text = ""
@@ -227,12 +228,20 @@ Public Class frmMain
             Return
         End If
 
-        ' Re-reads the boxes so hand-typed paths reach the conversion. The setters run checkExt
-        ' again and update btnJob.
-        Ana1InputFile = txtAna1PathName.Text
-        Ana2InputFile = txtAna2PathName.Text
-        Bgm1InputFile = txtBgm1PathName.Text
-        Bgm2InputFile = txtBgm2PathName.Text
+        ' Re-reads the boxes of the file channels so hand-typed paths reach the conversion. The
+        ' setters run checkExt again and update btnJob. A path they refuse keeps the old stored
+        ' path, so the job stops with btnJob disabled rather than write the old file.
+        If optAna1File.Checked Then Ana1InputFile = txtAna1PathName.Text
+        If optAna2File.Checked Then Ana2InputFile = txtAna2PathName.Text
+        If optBgm1File.Checked Then Bgm1InputFile = txtBgm1PathName.Text
+        If optBgm2File.Checked Then Bgm2InputFile = txtBgm2PathName.Text
+        If (optAna1File.Checked And Ana1InputFile <> txtAna1PathName.Text) _
+               Or (optAna2File.Checked And Ana2InputFile <> txtAna2PathName.Text) _
+               Or (optBgm1File.Checked And Bgm1InputFile <> txtBgm1PathName.Text) _
+               Or (optBgm2File.Checked And Bgm2InputFile <> txtBgm2PathName.Text) Then
+            JobButtonEnable(False)
+            Return
+        End If
 
         ' Folder is concatenated directly with file names, so it must end with a path separator.
         cardForm.Folder = m_strCardPath
@@ -244,6 +253,8 @@ Public Class frmMain
         ' Kept for the next dialog in this session only; SaveSetting does not store it.
         m_strCardPath = cardForm.Folder
 
+        ' Disabled while the job runs, since DoEvents in NormalizeWav would dispatch another click.
+        btnJob.Enabled = False
         Try
             ' The getter returns "" for a built-in channel, so that channel produces no file and
             ' no command line.
@@ -316,6 +327,8 @@ Public Class frmMain
                               MessageBoxButtons.OK,
                               MessageBoxIcon.Error)
             lblStatus.Text = ""
+        Finally
+            JobButtonEnable(True)
         End Try
     End Sub
 
@@ -445,6 +458,7 @@ Public Class frmMain
         ' and a full pipe that nobody reads would keep the process from exiting.
         Dim analyzeOutput As String = analyzeProcess.StandardError.ReadToEnd()
         analyzeProcess.WaitForExit()
+        analyzeProcess.Dispose()
 
         ' 最大音量（dB）を抽出
         Dim match As Match = Regex.Match(analyzeOutput, "max_volume:\s*(-?[0-9.]+)\s*dB")
@@ -473,18 +487,19 @@ Public Class frmMain
         normalizeInfo.RedirectStandardError = True
         normalizeInfo.RedirectStandardOutput = True
 
-        Dim normalizeProcess As New System.Diagnostics.Process() With {.StartInfo = normalizeInfo}
-        normalizeProcess.Start()
-        Dim normalizeOutput As String = normalizeProcess.StandardError.ReadToEnd()
-        normalizeProcess.WaitForExit()
-        lblStatus.Text = Path.GetFileName(inputFile) & "コンバート完了"
-        Application.DoEvents()
+        Using normalizeProcess As New System.Diagnostics.Process() With {.StartInfo = normalizeInfo}
+            normalizeProcess.Start()
+            Dim normalizeOutput As String = normalizeProcess.StandardError.ReadToEnd()
+            normalizeProcess.WaitForExit()
+            lblStatus.Text = Path.GetFileName(inputFile) & "コンバート完了"
+            Application.DoEvents()
 
-        ' Only the second run's exit code is checked; the first run is judged by whether
-        ' max_volume was found.
-        If normalizeProcess.ExitCode <> 0 Then
-            Throw New Exception("ffmpegでエラーが発生しました。" & Environment.NewLine & normalizeOutput)
-        End If
+            ' Only the second run's exit code is checked; the first run is judged by whether
+            ' max_volume was found.
+            If normalizeProcess.ExitCode <> 0 Then
+                Throw New Exception("ffmpegでエラーが発生しました。" & Environment.NewLine & normalizeOutput)
+            End If
+        End Using
 
         Return True
 

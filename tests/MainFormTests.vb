@@ -41,7 +41,9 @@ Public Class MainFormTests
     <Fact>
     Public Sub BrowseShowsTheChosenPathAndRefusesOtherTypes()
         Dim main = OpenMain()
-        ' Mono's file dialog opens in the folder of its last choice, so these stay in a folder that stays.
+        ' Mono's file dialog opens in the folder that it saved last, and fails on one since deleted,
+        ' so it starts afresh here, and these stay in a folder that stays.
+        File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono", "mwf_config"))
         Dim sound = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".mp3"), text = Path.ChangeExtension(sound, ".txt")
         File.WriteAllText(sound, "")
         File.WriteAllText(text, "")

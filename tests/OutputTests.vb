@@ -66,6 +66,7 @@ Public Class OutputTests
 
         Assert.Equal(ShiftJis.GetBytes("BGM1 TUNE.spm" & vbCrLf), File.ReadAllBytes(Card & "cmd.txt"))
         Assert.Equal({Card & "cmd.txt", Card & "TUNE.spm"}, Directory.GetFiles(Card).OrderBy(Function(x) x))
+        Assert.True(main.btnJob.Enabled)
     End Sub
 
     <Fact>
@@ -92,31 +93,39 @@ Public Class OutputTests
     End Sub
 
     <Fact>
-    Public Sub EmptyBoxOfAFileChannelStopsBeforeTheCardDialog()
+    Public Sub EmptyBoxOrATypedPathOfAnotherTypeStopsBeforeTheCardDialog()
         Dim main = OpenMain()
         main.optAna1File.PerformClick()
-        main.txtAna1PathName.Text = "/music/BELL.wav"
+        Drop(main.txtAna1PathName, Native("TUNE.spm", "SPM_16_chars_long"))
+        main.txtAna1PathName.Text = Path.Combine(Work, "TUNE.txt")
         main.optBgm1File.PerformClick()
 
         Assert.Equal({"BGM1ファイルを指定してください"}, RunJob(main))
+        main.optBgm1BuiltIn.PerformClick()
+        Assert.Empty(RunJob(main))
+        Assert.False(main.btnJob.Enabled)
         Assert.Empty(Directory.GetFiles(Card))
     End Sub
 
     <Fact>
     Public Sub CardDialogWithoutRemovableDiskWritesNothingOnCancel()
         Dim main = OpenMain()
-        Dim drives As String() = Nothing, canWrite = True
+        Dim drives As String() = Nothing, canWrite = True, shown As String = Nothing
         Dim titles = Dialogs(AddressOf main.btnJob.PerformClick,
                              Sub(f)
                                  Dim card = CType(f, frmCardOutput)
                                  drives = card.cboDrive.Items.Cast(Of String)().ToArray()
-                                 canWrite = card.btnOK.Enabled
+                                 ' A folder on a fixed drive, as a card path kept from an earlier run would be, then the 4 s refresh.
                                  card.Folder = Me.Card
+                                 GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(card.Timer1, {EventArgs.Empty})
+                                 canWrite = card.btnOK.Enabled
+                                 shown = card.lblMemo1.Text
                                  card.btnCancel.PerformClick()
                              End Sub)
         Assert.Equal({"カード出力"}, titles)
         Assert.Equal({"リムーバブルディスクがありません"}, drives)
         Assert.False(canWrite)
+        Assert.Equal("", shown)
         Assert.Empty(Directory.GetFiles(Card))
         Assert.Equal("", main.lblStatus.Text)
     End Sub
