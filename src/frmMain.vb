@@ -33,7 +33,7 @@ Public Class frmMain
     ''' Set only once at load. While False, JobButtonEnable keeps btnJob disabled whatever its
     ''' argument is.
     ''' </summary>
-    Private m_ffmpregFlag As Boolean
+    Private m_ffmpegFlag As Boolean
 
     ''' <summary>
     ''' The restored choice goes through the Click handlers, called directly since PerformClick does
@@ -71,9 +71,9 @@ Public Class frmMain
         ' The path is relative, so it is looked up in the current working directory. This runs
         ' after LoadSetting, so setters called there saw the flag still False.
         If FileIO.FileSystem.FileExists(ExeName) Then
-            m_ffmpregFlag = True
+            m_ffmpegFlag = True
         Else
-            m_ffmpregFlag = False
+            m_ffmpegFlag = False
             lblStatus.Text = "エラー:" & ExeName & "がありません"
         End If
         ' Overrides any disabling by the setters during LoadSetting. At start-up only the ffmpeg
@@ -187,7 +187,7 @@ Public Class frmMain
     ''' btnJob is enabled only when the caller allows it and ffmpeg was found.
     ''' </summary>
     Private Sub JobButtonEnable(flag As Boolean)
-        If flag And m_ffmpregFlag Then
+        If flag And m_ffmpegFlag Then
             btnJob.Enabled = True
         Else
             btnJob.Enabled = False
