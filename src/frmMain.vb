@@ -27,7 +27,7 @@ Public Class frmMain
     ''' The target peak in dB. It is replaced by the registry value GainSetting when present and
     ''' saved back on closing.
     ''' </summary>
-    Private m_GainSetting As Double = -2.0
+    Private m_GainSetting As Double = DefaultGain
 
     ''' <summary>
     ''' Set only once at load. While False, JobButtonEnable keeps btnJob disabled whatever its
