@@ -372,8 +372,6 @@ Public Class frmMain
                Or String.Compare(ext, ".WAV", True) = 0 Then
             outputFile = outputPathNameWithoutEXT & ".wav"
             Call NormalizeWav(inputPathName, outputFile)
-            Dim args As String
-            args = "-i """ & inputPathName & """ -y -ar 22050 -ac 1 """ & outputFile & """"
         End If
 
         If String.Compare(ext, ".SPM", True) = 0 Then
@@ -435,7 +433,6 @@ Public Class frmMain
     ''' PCM at 22050 Hz mono. It returns True or throws.
     ''' </summary>
     Public Function NormalizeWav(inputFile As String, outputFile As String) As Boolean
-        Dim ffmpegPath As String = ExeName
         lblStatus.Text = Path.GetFileName(inputFile) & "コンバート中"
         ' DoEvents lets the label repaint while this thread waits on ffmpeg. It also dispatches
         ' any other queued input.
@@ -443,7 +440,7 @@ Public Class frmMain
 
         ' 1回目：最大音量取得
         Dim analyzeInfo As New ProcessStartInfo()
-        analyzeInfo.FileName = ffmpegPath
+        analyzeInfo.FileName = ExeName
         ' The decoded audio goes to the Windows null device; only the statistics on stderr are
         ' used.
         analyzeInfo.Arguments = "-i """ & inputFile & """ -af volumedetect -f null NUL"
@@ -476,7 +473,7 @@ Public Class frmMain
 
         ' 2回目：ノーマライズ処理
         Dim normalizeInfo As New ProcessStartInfo()
-        normalizeInfo.FileName = ffmpegPath
+        normalizeInfo.FileName = ExeName
         ' The gain is the target peak minus the measured peak. With m_GainSetting -2 and
         ' max_volume -6.5 dB this gives volume=4.5dB, and a 0 dB peak gives -2dB. "0.###" with
         ' InvariantCulture keeps a dot and at most three decimals, so -2.12345 becomes -2.123. -y

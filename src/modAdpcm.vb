@@ -47,7 +47,6 @@ Module modAdpcm
     ''' </summary>
     Public Function ADPCM_Encode(ByRef pP As st_Adpcm, ByVal PCM As UInt16) As Byte
         Dim signed As Byte
-        Dim shift As Integer
         Dim ADPCM As Byte
         Dim difference As Integer
         Dim Delta As UInt16
