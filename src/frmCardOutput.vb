@@ -72,7 +72,7 @@ Public Class frmCardOutput
         ' Drive entries start with "X:\", so a colon at index 1 separates them from the
         ' placeholder.
         If strDrvBuf(1) = ":" Then
-            strDriveId = CStr(strDrvBuf(0))
+            strDriveId = strDrvBuf(0)
             ' For a character outside A–Z, m_strFolder keeps its previous value.
             If InStr("ABCDEFGHIJKLMNOPQRSTUVWXYZ", strDriveId) >= 1 Then
                 m_strFolder = strDriveId & ":\"

@@ -63,11 +63,11 @@ Module modAdpcm
         ADPCM = 0
         ' Starting at step/8 rounds the result. The largest Delta is 4095+32767+16383+8191 =
         ' 61336, so UInt16 cannot overflow.
-        Delta = CUShort(pP.StepValue >> 3)
+        Delta = pP.StepValue >> 3
         If difference >= pP.StepValue Then
             ADPCM = &H4
             difference -= pP.StepValue
-            Delta = CUShort(Delta + pP.StepValue)
+            Delta = Delta + pP.StepValue
         End If
 
         ' StepValue is halved in place here and reloaded from StepTbl at the end.
@@ -75,26 +75,26 @@ Module modAdpcm
         If difference >= pP.StepValue Then
             ADPCM = CByte(ADPCM Or &H2)
             difference -= pP.StepValue
-            Delta = CUShort(Delta + pP.StepValue)
+            Delta = Delta + pP.StepValue
         End If
 
         pP.StepValue >>= 1
         If difference >= pP.StepValue Then
             ADPCM = CByte(ADPCM Or &H1)
-            Delta = CUShort(Delta + pP.StepValue)
+            Delta = Delta + pP.StepValue
         End If
 
         If (signed = 8) Then
             If (pP.VirtualPCM < Delta) Then
                 pP.VirtualPCM = PCM16_MIN
             Else
-                pP.VirtualPCM = CUShort(pP.VirtualPCM - Delta)
+                pP.VirtualPCM = pP.VirtualPCM - Delta
             End If
         Else
-            If (CUInt(PCM16_MAX - pP.VirtualPCM) < Delta) Then
+            If (PCM16_MAX - pP.VirtualPCM < Delta) Then
                 pP.VirtualPCM = PCM16_MAX
             Else
-                pP.VirtualPCM = CUShort(pP.VirtualPCM + Delta)
+                pP.VirtualPCM = pP.VirtualPCM + Delta
             End If
         End If
 
@@ -118,23 +118,23 @@ Module modAdpcm
         If (pP.Index < MIN_INDEX) Then pP.Index = MIN_INDEX
         If (pP.Index > MAX_INDEX - 1) Then pP.Index = MAX_INDEX - 1
 
-        Delta = CUShort(pP.StepValue >> 3)
-        If ((ADPCM And &H4) <> 0) Then Delta = CUShort(Delta + pP.StepValue)
-        If ((ADPCM And &H2) <> 0) Then Delta = CUShort(Delta + (pP.StepValue >> 1))
-        If ((ADPCM And &H1) <> 0) Then Delta = CUShort(Delta + (pP.StepValue >> 2))
+        Delta = pP.StepValue >> 3
+        If ((ADPCM And &H4) <> 0) Then Delta = Delta + pP.StepValue
+        If ((ADPCM And &H2) <> 0) Then Delta = Delta + (pP.StepValue >> 1)
+        If ((ADPCM And &H1) <> 0) Then Delta = Delta + (pP.StepValue >> 2)
 
         If ((ADPCM And 8) <> 0) Then
             If (pP.VirtualPCM < Delta) Then
                 pP.VirtualPCM = PCM16_MIN
             Else
-                pP.VirtualPCM = CUShort(pP.VirtualPCM - Delta)
+                pP.VirtualPCM = pP.VirtualPCM - Delta
             End If
         Else
 
-            If (CUInt(PCM16_MAX - pP.VirtualPCM) < Delta) Then
+            If (PCM16_MAX - pP.VirtualPCM < Delta) Then
                 pP.VirtualPCM = PCM16_MAX
             Else
-                pP.VirtualPCM = CUShort(pP.VirtualPCM + Delta)
+                pP.VirtualPCM = pP.VirtualPCM + Delta
             End If
         End If
 
